@@ -348,8 +348,8 @@ Public Class Form1
         Dim y3 = Math.Cos(winkel2 * winkel / 180) * r2
 
         canmy.DrawLine(myPen, x1, y1, y2 + x1, x2 + y1)
-        canmy.FillEllipse(BrushRed, x1 - 6 * a, y1 - 6 * a, 12 * a, 12 * a)
-        canmy.FillEllipse(BrushWhite, y3 + x1, x3 + y1, 5 * a, 5 * a)
+        canmy.FillEllipse(BrushRed, CInt(x1 - 6 * a), CInt(y1 - 6 * a), CInt(12 * a), CInt(12 * a))
+        canmy.FillEllipse(BrushWhite, CInt(y3 + x1), CInt(x3 + y1), CInt(5 * a), CInt(5 * a))
 
         canmy.Dispose()
         ' One bitmap is replaced on every tick, and collecting here reclaims them.
