@@ -42,10 +42,10 @@ Public Class Form1
         tx1 = Timer1
         tx2 = Timer2
         l8 = Label8
-        MenuItem6.Checked = m6
 
         ' Einstellungen und Farben
         absenderlesen()
+        MenuItem6.Checked = m6
         lesencolor()
 
         ' Sprache
@@ -235,7 +235,7 @@ Public Class Form1
 
         End If
 
-        Label3.Text = s0
+        If gps.GetPosition.Latitude <> 0 Then Label3.Text = s0
 
         printxx(ss, "Max: " & max)
 
@@ -565,7 +565,7 @@ Public Class Form1
         End If
 
         ' ausdruck
-        Label3.Text = s0
+        If data(3) <> 0 Then Label3.Text = s0
         printxx(s, "Max: " & max)
         ' The second count is always 12 here, unlike the device path.
         Label4.Text = "S: " & CInt(datb(7)) & "/12"
