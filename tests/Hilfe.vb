@@ -26,6 +26,7 @@ Module Hilfe
                                    Exit For
                                Next
                            End Sub
+        Meldung = Nothing
         z.Start()
         aktion()
         z.Stop()
