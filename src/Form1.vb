@@ -120,9 +120,9 @@ Public Class Form1
             ' querformat
             Label3.Visible = False
             If v480() = True Then PictureBox1.Width = 480
+            If s320() = True Then PictureBox1.Width = Me.Width
             PictureBox1.Left = (Me.Width - PictureBox1.Width) / 2
             PictureBox1.Height = Me.Height
-            If s320() = True Then PictureBox1.Width = Me.Width
         Else
 
             ' hochformat
@@ -352,6 +352,8 @@ Public Class Form1
         canmy.FillEllipse(BrushWhite, CInt(y3 + x1), CInt(x3 + y1), CInt(5 * a), CInt(5 * a))
 
         canmy.Dispose()
+        myFont.Dispose() : myFont2.Dispose() : myFontx.Dispose()
+        myBrush.Dispose() : myBrushWhite.Dispose() : BrushRed.Dispose() : BrushWhite.Dispose() : myPen.Dispose()
         ' One bitmap is replaced on every tick, and collecting here reclaims them.
         GC.Collect()
 
