@@ -279,8 +279,6 @@ Public Class Form1
         canmy = Graphics.FromImage(PictureBox1.Image)
 
         'Faktor errechnen
-        Dim w As Object = Screen.PrimaryScreen.Bounds.Width
-        Dim h As Object = Screen.PrimaryScreen.Bounds.Height
         ' The pixel positions below are laid out for a 240-pixel-wide screen and scaled by a. When
         ' several screen checks are true, the last one wins.
         Dim a As Double = 1
@@ -321,8 +319,6 @@ Public Class Form1
         Dim BrushWhite As New SolidBrush(Color.White)
 
         ' Winkel errechnen
-        Dim winkel
-        winkel = Math.PI
         Dim r1 As Integer = 100 * a
         Dim r2 As Integer = 112 * a
 
@@ -341,11 +337,11 @@ Public Class Form1
         ' Sin feeds the screen Y offset and Cos the X offset, as swapped in DrawLine, so the angle
         ' turns clockwise from the right. Example at a = 1, speed 60: angle 210°, X offset cos·100
         ' = -87, Y offset sin·100 = -50, so the tip is 87 px left of and 50 px above the centre.
-        Dim x2 As Integer = Math.Sin(winkel1 * winkel / 180) * r1
-        Dim y2 As Integer = Math.Cos(winkel1 * winkel / 180) * r1
+        Dim x2 As Integer = Math.Sin(winkel1 * Math.PI / 180) * r1
+        Dim y2 As Integer = Math.Cos(winkel1 * Math.PI / 180) * r1
         ' Fixed white mark at 200° on a slightly longer radius. It does not move with the speed.
-        Dim x3 = Math.Sin(winkel2 * winkel / 180) * r2
-        Dim y3 = Math.Cos(winkel2 * winkel / 180) * r2
+        Dim x3 = Math.Sin(winkel2 * Math.PI / 180) * r2
+        Dim y3 = Math.Cos(winkel2 * Math.PI / 180) * r2
 
         canmy.DrawLine(myPen, x1, y1, y2 + x1, x2 + y1)
         canmy.FillEllipse(BrushRed, CInt(x1 - 6 * a), CInt(y1 - 6 * a), CInt(12 * a), CInt(12 * a))
