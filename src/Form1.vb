@@ -245,15 +245,15 @@ Public Class Form1
         If ss > max Then max = ss
 
         ' reset wenn null ist
-        Dim lx As Object
-        lx = gps.GetPosition.Latitude
-        lat = lx
+        Dim breite As Object
+        breite = gps.GetPosition.Latitude
+        lat = breite
         lon = gps.GetPosition.Longitude
         ' A zero latitude counts as no fix. Clearing sx makes the next fix beep again.
-        If lx = 0 Then sx = False
+        If breite = 0 Then sx = False
 
         ' signal geben wenn kein fehler ist
-        If lx <> 0 Then
+        If breite <> 0 Then
             If sx = False Then
                 sx = True
                 msgBeep(64) ' Ok Sound
@@ -383,8 +383,7 @@ Public Class Form1
 
         Dim t
         t = FormatNumber(n / nn, 1)
-        ' This writes the field lx, which printxx draws under the dial. The local lx in the timer
-        ' handlers is a different variable.
+        ' This writes the field lx, which printxx draws under the dial.
         lx = "Ø: " & t
 
         ' With the 1000 ms timers, 3600 samples are about an hour with a fix. The next sample then
@@ -570,11 +569,11 @@ Public Class Form1
 
         If s > max Then max = s
 
-        Dim lx As Object = data(3)
+        Dim breite As Object = data(3)
         lat = data(3) : lon = data(5)
 
-        If lx = 0 Then sx = False
-        If lx <> 0 Then
+        If breite = 0 Then sx = False
+        If breite <> 0 Then
             If sx = False Then
                 sx = True
                 msgBeep(64)     ' Ok Sound
